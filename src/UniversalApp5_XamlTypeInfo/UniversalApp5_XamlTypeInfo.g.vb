@@ -3,6 +3,111 @@ Imports Windows.UI.Xaml.Markup
 
 Namespace UniversalApp5_XamlTypeInfo
 '''<summary>
+'''XamlTypeInfoProvider
+'''</summary>
+<GeneratedCodeAttribute("Microsoft.Windows.UI.Xaml.Build.Tasks", "14.0.0.0"), _
+ System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+Friend Class XamlTypeInfoProvider
+
+    Private _xamlTypes As New Dictionary(Of String, IXamlType)
+
+    Public Function GetXamlTypeByType(ByVal type As Type) As IXamlType
+        Return GetXamlTypeByName(type.FullName)
+    End Function
+
+    Public Function GetXamlTypeByName(ByVal typeName As String) As IXamlType
+        If String.IsNullOrEmpty(typeName) Then
+            Return Nothing
+        End If
+
+        Dim xamlType As IXamlType = Nothing
+        If Not _xamlTypes.TryGetValue(typeName, xamlType) Then
+            xamlType = CreateXamlType(typeName)
+            If xamlType IsNot Nothing Then
+                _xamlTypes.Add(typeName, xamlType)
+            End If
+        End If
+        Return xamlType
+    End Function
+
+    Private Function CreateXamlType(ByVal typeName As String) As IXamlType
+        Select Case typeName
+            Case "Windows.UI.Xaml.Controls.Page"
+                Return New XamlSystemBaseType(typeName, GetType(Global.Windows.UI.Xaml.Controls.Page))
+
+            Case "UniversalApp5.MainPage"
+                Dim userType As New XamlUserType(Me, typeName, GetType(Global.UniversalApp5.MainPage), GetXamlTypeByName("Windows.UI.Xaml.Controls.Page"))
+                userType.Activator = Function() New Global.UniversalApp5.MainPage()
+                userType.SetIsLocalType()
+                Return userType
+        End Select
+        Return Nothing
+    End Function
+
+    Public Function GetMemberByLongName(ByVal longMemberName As String) As IXamlMember
+        ' The app's own types have no members in its markup.
+        Return Nothing
+    End Function
+
+End Class
+
+'''<summary>
+'''XamlSystemBaseType
+'''</summary>
+<GeneratedCodeAttribute("Microsoft.Windows.UI.Xaml.Build.Tasks", "14.0.0.0"), _
+ System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+Friend Class XamlSystemBaseType
+    Implements IXamlType
+
+    Public Sub New(ByVal fullName As String, ByVal underlyingType As Type)
+        Me.FullName = fullName
+        Me.UnderlyingType = underlyingType
+    End Sub
+
+    Public ReadOnly Property FullName As String
+    Public ReadOnly Property UnderlyingType As Type
+
+    Public Overridable ReadOnly Property BaseType As IXamlType
+    Public Overridable ReadOnly Property IsArray As Boolean
+    Public Overridable ReadOnly Property IsCollection As Boolean
+    Public Overridable ReadOnly Property IsConstructible As Boolean
+    Public Overridable ReadOnly Property IsDictionary As Boolean
+    Public Overridable ReadOnly Property IsMarkupExtension As Boolean
+    Public Overridable ReadOnly Property IsBindable As Boolean
+    Public Overridable ReadOnly Property IsReturnTypeStub As Boolean
+    Public Overridable ReadOnly Property IsLocalType As Boolean
+    Public Overridable ReadOnly Property ContentProperty As IXamlMember
+    Public Overridable ReadOnly Property ItemType As IXamlType
+    Public Overridable ReadOnly Property KeyType As IXamlType
+
+    ' The host knows a system type itself: the app's metadata neither creates nor fills it.
+    Public Overridable Function GetMember(ByVal name As String) As IXamlMember
+        Throw New NotImplementedException()
+    End Function
+
+    Public Overridable Function ActivateInstance() As Object Implements IXamlType.ActivateInstance
+        Throw New NotImplementedException()
+    End Function
+
+    Public Overridable Sub AddToMap(ByVal instance As Object, ByVal key As Object, ByVal item As Object)
+        Throw New NotImplementedException()
+    End Sub
+
+    Public Overridable Sub AddToVector(ByVal instance As Object, ByVal item As Object)
+        Throw New NotImplementedException()
+    End Sub
+
+    Public Overridable Sub RunInitializer()
+        Throw New NotImplementedException()
+    End Sub
+
+    Public Overridable Function CreateFromString(ByVal input As String) As Object
+        Throw New NotImplementedException()
+    End Function
+
+End Class
+
+'''<summary>
 '''XamlUserType
 '''</summary>
 <GeneratedCodeAttribute("Microsoft.Windows.UI.Xaml.Build.Tasks", "14.0.0.0"), _
@@ -112,11 +217,11 @@ Friend Class XamlUserType
     End Function
 
     Public Overrides Sub AddToMap(ByVal instance As Object, ByVal key As Object, ByVal item As Object)
-        DictionaryAdd(instance, key, item)
+        DictionaryAdd.Invoke(instance, key, item)
     End Sub
 
     Public Overrides Sub AddToVector(ByVal instance As Object, ByVal item As Object)
-        CollectionAdd(instance, item)
+        CollectionAdd.Invoke(instance, item)
     End Sub
 
     Public Overrides Sub RunInitializer()
@@ -319,7 +424,7 @@ Friend Class XamlMember
 
     Public Sub SetValue(ByVal instance As Object, ByVal value As Object) Implements IXamlMember.SetValue
         If Setter IsNot Nothing Then
-            Setter(instance, value)
+            Setter.Invoke(instance, value)
         Else
             Throw New InvalidOperationException("SetValue")
         End If
