@@ -1,7 +1,6 @@
 ' Stand-in for the Windows Runtime XAML host's Windows.UI.Xaml.Application, which runs only on
 ' Windows: it starts the app, launches it once, reads its markup and suspends it as its window closes.
 Imports System.IO
-Imports System.Reflection
 Imports Windows.ApplicationModel
 Imports Windows.ApplicationModel.Activation
 
