@@ -33,7 +33,7 @@ Public NotInheritable Class MainPage
         ' A missing or malformed file throws here, before the grid gets any items.
         Dim doc = XElement.Load("photo_etc.xml")
         Dim list = New List(Of ImageInfo)()
-        For Each imageData As XElement In doc.Descendants("情報").Select(Function(m) m)
+        For Each imageData As XElement In doc.Descendants("情報")
 
             list.Add(New ImageInfo With {.画像名 = "ms-appx:///Image/" + imageData.Element("画像名").Value})
         Next
