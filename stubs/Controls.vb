@@ -11,7 +11,7 @@ Namespace Windows.UI.Xaml.Controls
 
         Public Event NavigationFailed(ByVal sender As Object, ByVal e As NavigationFailedEventArgs)
 
-        Public Function Navigate(ByVal sourcePageType As Type, ByVal parameter As Object) As Boolean
+        Public Sub Navigate(ByVal sourcePageType As Type, ByVal parameter As Object)
             Dim page As Page = Nothing
             Try
                 Dim xamlType = DirectCast(Application.Current, IXamlMetadataProvider).GetXamlType(sourcePageType)
@@ -20,12 +20,11 @@ Namespace Windows.UI.Xaml.Controls
             End Try
             If page Is Nothing Then
                 RaiseEvent NavigationFailed(Me, New NavigationFailedEventArgs With {.SourcePageType = sourcePageType})
-                Return False
+                Return
             End If
             Content = page
-            page.OnNavigatedTo(New NavigationEventArgs With {.Parameter = parameter})
-            Return True
-        End Function
+            page.OnNavigatedTo(New NavigationEventArgs())
+        End Sub
 
     End Class
 
@@ -48,7 +47,6 @@ End Namespace
 Namespace Windows.UI.Xaml.Navigation
 
     Public Class NavigationEventArgs
-        Public Property Parameter As Object
     End Class
 
     Public Class NavigationFailedEventArgs

@@ -42,7 +42,7 @@ Public Class AppTests
     <Fact>
     Public Sub FailedNavigationThrowsWithThePageTypeName()
         Dim frame = Launch()
-        Dim ex = Assert.Throws(Of Exception)(Function() frame.Navigate(GetType(ImageInfo), Nothing))
+        Dim ex = Assert.Throws(Of Exception)(Sub() frame.Navigate(GetType(ImageInfo), Nothing))
         Assert.Equal("Failed to load Page UniversalApp5.ImageInfo", ex.Message)
     End Sub
 
